@@ -20,6 +20,7 @@ Public Class FrmMain
 
     Private Sub BtnModifyData_Click(sender As Object, e As EventArgs) Handles BtnModifyData.Click
         ModifyData()
+        ShowChanges()
         ModifyGuiAfterModifyingData()
     End Sub
 
@@ -148,7 +149,7 @@ Public Class FrmMain
             Exit Sub
         End If
 
-        For lineNo As Integer = 0 To OriginalDataList.Count - 1
+        For lineNo As Integer = 0 To Math.Min(OriginalDataList.Count, ModifiedDataList.Count) - 1
             If OriginalDataList(lineNo) = ModifiedDataList(lineNo).Line Then
                 Continue For
             End If

@@ -33,7 +33,7 @@ Public Class FrmModifications
             ' shows as 5.
             DgvModifications.Rows.Add(ModifiedDataList(startLineIndex).Line,
                                       ModifiedDataList(i).Line, i + 1,
-                                      0, False)
+                                      "0", False)
             Dim T As Integer = Nothing
             Dim partsOfLine() As String = ModifiedDataList(startLineIndex).Line.Split(CType(" ", Char))
             If Not Integer.TryParse(partsOfLine.FirstOrDefault(Function(x) x.StartsWith("T")).Substring(1), T) Then
@@ -135,12 +135,12 @@ Public Class FrmModifications
             ' Only 0 to 10 is accepted; anything else resets to 0, which means no change.
             If Not Double.TryParse(DgvModifications.CurrentCell.Value.ToString(), result) OrElse
                 result < 0 OrElse result > 10 Then
-                DgvModifications.CurrentCell.Value = 0
+                DgvModifications.CurrentCell.Value = "0"
             End If
     End Sub
 
     Private Sub DgvModifications_SelectionChanged(sender As Object, e As EventArgs) Handles DgvModifications.SelectionChanged
-        If DgvModifications.SelectedCells.Cast(Of DataGridViewCell).Count = 0 OrElse DgvModifications.SelectedCells(0).ColumnIndex > 3 Then
+        If DgvModifications.SelectedCells.Cast(Of DataGridViewCell).Count = 0 OrElse DgvModifications.SelectedCells(0).ColumnIndex >= 3 Then
             Exit Sub
         End If
         ' Any click left of the checkbox moves input to this row's K cell.
