@@ -72,7 +72,7 @@ Public Class FrmMain
                 Exit Sub
             End If
 
-            ModifiedDataList(lineNo).Line = ModifiedDataList(lineNo).Line.Replace(" A0.", Nothing)
+            ModifiedDataList(lineNo).Line = RegularExpressions.Regex.Replace(ModifiedDataList(lineNo).Line, " A0\.(?!\d)", String.Empty)
             ModifiedDataList(lineNo).Remark = "A0. entfernt"
 
             ' Trim and then split on single spaces, so a line such as "N10" gives one fragment and
@@ -105,6 +105,7 @@ Public Class FrmMain
 
     Private Sub ModifyGuiAfterLoadingData()
         BtnModifyData.Enabled = True
+        BtnSaveFile.Enabled = False
     End Sub
 
     Private Sub ModifyGuiAfterModifyingData()
@@ -159,7 +160,9 @@ Public Class FrmMain
     End Sub
 
     Private Sub SaveFile()
-        SfdModifiedFile.ShowDialog(Me)
+        If SfdModifiedFile.ShowDialog(Me) <> DialogResult.OK Then
+            Exit Sub
+        End If
 
         If String.IsNullOrEmpty(SfdModifiedFile.FileName.Trim()) Then
             Exit Sub

@@ -106,7 +106,8 @@ Public Class FrmModifications
     End Sub
 
     Private Sub SetIkDrillModifications()
-        For Each row As DataGridViewRow In DgvModifications.Rows.Cast(Of DataGridViewRow)
+        ' Bottom up, so an M88 insert shifts only lines whose rows are done and the stored indices stay right.
+        For Each row As DataGridViewRow In DgvModifications.Rows.Cast(Of DataGridViewRow).Reverse()
             If Not CBool(row.Cells(4).Value) Then
                 Continue For
             End If

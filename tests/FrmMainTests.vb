@@ -2,7 +2,7 @@
 
 Public Class FrmMainTests
     Private Shared ReadOnly NL As String = Environment.NewLine
-    Private Shared ReadOnly Program As String = String.Join(NL, "N10 G90 A0. X0. Y0.", "N20 A0.", "N30 T1 M6", "N40 G0 X0. Y0. M8 ",
+    Private Shared ReadOnly Program As String = String.Join(NL, "N10 G90 A0. X0. Y0.", "N20 A0.", "N30 T1 M6", "N40 G0 A0.5 X0. Y0. M8 ",
         "N50 G73 X10. Y10. Z-5. R2. F100", "N60 G80", "N70 G91 G28 Z0. M9", "N80 X0. Y0.", "N90 M30")
 
     Private Shared Sub LoadAndModify(main As FrmMain, text As String, useDefaults As DialogResult, work As Action(Of DataGridView), showChanges As DialogResult)
@@ -34,18 +34,30 @@ Public Class FrmMainTests
                                                                            TypeInto(grid, 3, 0, (2.5).ToString())
                                                                            grid(4, 0).Value = True
                                                                        End Sub)
-        Assert.Equal({"N10 G90 X0. Y0.", "N30 T1 M6", "M88", "N40 G0 X0. Y0.", "N50 G73 K2.5 X10. Y10. Z-5. R2. F100",
+        Assert.Equal({"N10 G90 X0. Y0.", "N30 T1 M6", "M88", "N40 G0 A0.5 X0. Y0.", "N50 G73 K2.5 X10. Y10. Z-5. R2. F100",
                       "N60 G80", "N70 G91 G28 Z0. M89", "N80 Y0.", "N90 M30"}, lines)
+        ' Three drilled tools, each G73 line right after its tool change: every block gets its own M88 and M89.
+        Dim threeTools As String = String.Join(NL, "N1 G90", "T1 M6", "G73 X1.", "G80", "G91 G28 Z0. M9", "T2 M6", "G73 X2.", "G80", "G91 G28 Z0. M9",
+                                               "T3 M6", "G73 X3.", "G80", "G91 G28 Z0. M9", "M30")
+        Assert.Equal({"N1 G90", "T1 M6", "M88", "G73 X1.", "G80", "G91 G28 Z0. M89", "T2 M6", "M88", "G73 X2.", "G80", "G91 G28 Z0. M89",
+                      "T3 M6", "M88", "G73 X3.", "G80", "G91 G28 Z0. M89", "M30"},
+                     ModifyAndSave(threeTools, DialogResult.No, Sub(grid) grid.Rows.Cast(Of DataGridViewRow).ToList().ForEach(Sub(row) row.Cells(4).Value = True)))
     End Sub
 
     <Fact>
-    Public Sub SavingWithoutLinesShowsDataErrorAndWritesNoFile()
+    Public Sub SavingWritesNoFileWithoutLinesOrWhenCancelled()
         Using main As FrmMain = Start()
             Clipboard.Clear()
             Click(main, "BtnGetCommandTextFromClipboard")
             Click(main, "BtnModifyData", Answer(DialogResult.No), Edit("DgvModifications", Nothing), Answer(DialogResult.No))
             Click(main, "BtnSaveFile")
             Assert.Equal({"Datenfehler!"}, Messages)
+            Assert.Empty(Directory.GetFiles(".", "*.NC"))
+            ' A save dialog cancelled after an earlier save writes nothing.
+            LoadAndModify(main, Program, DialogResult.No, Nothing, DialogResult.No)
+            Click(main, "BtnSaveFile", SaveAs(Path.GetFullPath("out.NC")))
+            File.Delete("out.NC")
+            Click(main, "BtnSaveFile", Answer(DialogResult.Cancel))
             Assert.Empty(Directory.GetFiles(".", "*.NC"))
         End Using
     End Sub
@@ -74,6 +86,9 @@ Public Class FrmMainTests
             LoadAndModify(main, Program, DialogResult.Yes, Nothing, DialogResult.Yes)
             Assert.Contains($"Zeile 1: A0. entfernt{NL}{NL}alt:{NL}N10 G90 A0. X0. Y0.{NL}{NL}neu:{NL}N10 G90 X0. Y0.", Messages)
             Assert.True(main.Controls("BtnSaveFile").Enabled)
+            ' New clipboard data must be modified again before they can be saved.
+            Click(main, "BtnGetCommandTextFromClipboard")
+            Assert.False(main.Controls("BtnSaveFile").Enabled)
         End Using
     End Sub
 
