@@ -20,9 +20,9 @@ Public Class FrmKValueEditor
         ' Commits a pending edit so the typed value is read.
         DgvKValues.EndEdit()
         DefaultValuePairs.Clear()
-        For Each row As DataGridViewRow In DgvKValues.Rows.Cast(Of DataGridViewRow)
-            Dim T As Integer = Nothing
-            Dim kValue As Double = Nothing
+        For Each row As DataGridViewRow In DgvKValues.Rows
+            Dim T As Integer
+            Dim kValue As Double
             ' Rows without a whole T number and a K value are left out.
             If row.IsNewRow OrElse Not Integer.TryParse(CStr(row.Cells(0).Value), T) OrElse
                 Not Double.TryParse(CStr(row.Cells(1).Value), kValue) Then

@@ -126,9 +126,7 @@ Public Class FrmMain
             Exit Sub
         End If
 
-        Dim Lines() As String = File.ReadAllLines(FileForDefaultKValues)
-
-        For Each line As String In Lines
+        For Each line As String In File.ReadAllLines(FileForDefaultKValues)
             Dim Fragments() As String = line.Split("|"c)
             ' Each line must be "key|value". A repeated key makes Dictionary.Add throw.
             DefaultValuePairs.Add(Integer.Parse(Fragments(0)), Double.Parse(Fragments(1)))

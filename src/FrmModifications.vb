@@ -34,8 +34,8 @@ Public Class FrmModifications
             DgvModifications.Rows.Add(ModifiedDataList(startLineIndex).Line,
                                       ModifiedDataList(i).Line, i + 1,
                                       "0", False)
-            Dim T As Integer = Nothing
-            Dim partsOfLine() As String = ModifiedDataList(startLineIndex).Line.Split(CType(" ", Char))
+            Dim T As Integer
+            Dim partsOfLine() As String = ModifiedDataList(startLineIndex).Line.Split(" "c)
             If Not Integer.TryParse(partsOfLine.FirstOrDefault(Function(x) x.StartsWith("T")).Substring(1), T) Then
                 Continue For
             End If
@@ -89,7 +89,7 @@ Public Class FrmModifications
     End Sub
 
     Private Sub SetStandardKValues()
-        For Each row As DataGridViewRow In DgvModifications.Rows.Cast(Of DataGridViewRow)
+        For Each row As DataGridViewRow In DgvModifications.Rows
             Dim lineIndex As Integer = Integer.Parse(row.Cells(2).Value.ToString())
             ' An empty cell counts as 0, which means no change.
             If row.Cells(3).Value Is Nothing Then
@@ -141,7 +141,7 @@ Public Class FrmModifications
     End Sub
 
     Private Sub DgvModifications_SelectionChanged(sender As Object, e As EventArgs) Handles DgvModifications.SelectionChanged
-        If DgvModifications.SelectedCells.Cast(Of DataGridViewCell).Count = 0 OrElse DgvModifications.SelectedCells(0).ColumnIndex >= 3 Then
+        If DgvModifications.SelectedCells.Count = 0 OrElse DgvModifications.SelectedCells(0).ColumnIndex >= 3 Then
             Exit Sub
         End If
         ' Any click left of the checkbox moves input to this row's K cell.
