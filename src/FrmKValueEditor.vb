@@ -24,8 +24,8 @@ Public Class FrmKValueEditor
             Dim T As Integer
             Dim kValue As Double
             ' Rows without a whole T number and a K value are left out.
-            If row.IsNewRow OrElse Not Integer.TryParse(CStr(row.Cells(0).Value), T) OrElse
-                Not Double.TryParse(CStr(row.Cells(1).Value), kValue) Then
+            If row.IsNewRow OrElse Not Integer.TryParse(CStr(row.Cells(ColT.Index).Value), T) OrElse
+                Not Double.TryParse(CStr(row.Cells(ColKValue.Index).Value), kValue) Then
                 Continue For
             End If
             DefaultValuePairs(T) = kValue

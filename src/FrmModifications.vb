@@ -29,7 +29,7 @@ Public Class FrmModifications
                 Continue For
             End If
             ' The row is added before the T number is read, so it stays even when no default
-            ' applies; column 2 holds the one-based list index of the G73 line, e.g. list index 4
+            ' applies; ColGRowIndex holds the one-based list index of the G73 line, e.g. list index 4
             ' shows as 5.
             DgvModifications.Rows.Add(ModifiedDataList(startLineIndex).Line,
                                       ModifiedDataList(i).Line, i + 1,
@@ -45,7 +45,7 @@ Public Class FrmModifications
             If Not DefaultValuePairs.Keys.Contains(T) Then
                 Continue For
             End If
-            DgvModifications.Rows(DgvModifications.Rows.Count - 1).Cells(3).Value = DefaultValuePairs(T)
+            DgvModifications.Rows(DgvModifications.Rows.Count - 1).Cells(ColKValueToAdd.Index).Value = DefaultValuePairs(T)
         Next
     End Sub
 
@@ -90,12 +90,12 @@ Public Class FrmModifications
 
     Private Sub SetStandardKValues()
         For Each row As DataGridViewRow In DgvModifications.Rows
-            Dim lineIndex As Integer = Integer.Parse(row.Cells(2).Value.ToString())
+            Dim lineIndex As Integer = Integer.Parse(row.Cells(ColGRowIndex.Index).Value.ToString())
             ' An empty cell counts as 0, which means no change.
-            If row.Cells(3).Value Is Nothing Then
-                row.Cells(3).Value = "0"
+            If row.Cells(ColKValueToAdd.Index).Value Is Nothing Then
+                row.Cells(ColKValueToAdd.Index).Value = "0"
             End If
-            Dim kValueStr As String = row.Cells(3).Value.ToString()
+            Dim kValueStr As String = row.Cells(ColKValueToAdd.Index).Value.ToString()
             If kValueStr = "0" Then
                 Continue For
             End If
@@ -108,10 +108,10 @@ Public Class FrmModifications
     Private Sub SetIkDrillModifications()
         ' Bottom up, so an M88 insert shifts only lines whose rows are done and the stored indices stay right.
         For Each row As DataGridViewRow In DgvModifications.Rows.Cast(Of DataGridViewRow).Reverse()
-            If Not CBool(row.Cells(4).Value) Then
+            If Not CBool(row.Cells(ColUseIKDrill.Index).Value) Then
                 Continue For
             End If
-            Dim lineIndex As Integer = Integer.Parse(row.Cells(2).Value.ToString())
+            Dim lineIndex As Integer = Integer.Parse(row.Cells(ColGRowIndex.Index).Value.ToString())
             Dim startIndex As Integer = GetStartLineIndexFor(lineIndex)
             ' M88 goes right after the tool change, and M9 becomes M89 at the end line below.
             ModifiedDataList.Insert(startIndex + 1, New LinePack() With {
@@ -129,7 +129,7 @@ Public Class FrmModifications
     End Sub
 
     Private Sub DgvModifications_CellEndEdit(sender As Object, e As DataGridViewCellEventArgs) Handles DgvModifications.CellEndEdit
-        If Not e.ColumnIndex = 3 Then
+        If Not e.ColumnIndex = ColKValueToAdd.Index Then
             Exit Sub
         End If
             Dim result As Double = 0
@@ -141,11 +141,11 @@ Public Class FrmModifications
     End Sub
 
     Private Sub DgvModifications_SelectionChanged(sender As Object, e As EventArgs) Handles DgvModifications.SelectionChanged
-        If DgvModifications.SelectedCells.Count = 0 OrElse DgvModifications.SelectedCells(0).ColumnIndex >= 3 Then
+        If DgvModifications.SelectedCells.Count = 0 OrElse DgvModifications.SelectedCells(0).ColumnIndex >= ColKValueToAdd.Index Then
             Exit Sub
         End If
         ' Any click left of the checkbox moves input to this row's K cell.
-        DgvModifications.CurrentCell = DgvModifications(3, DgvModifications.SelectedCells(0).RowIndex)
+        DgvModifications.CurrentCell = DgvModifications(ColKValueToAdd.Index, DgvModifications.SelectedCells(0).RowIndex)
     End Sub
 
 End Class
