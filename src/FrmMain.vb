@@ -117,7 +117,7 @@ Public Class FrmMain
         ' A0. lines are removed before the editor opens, so it works on the shortened list. The
         ' penultimate line is found only after the editor has run.
         RemoveA0Dot()
-        ShowKValueEditor()
+        ShowModificationEditor()
         RemoveX0DotFromPenultimateLine()
     End Sub
 
@@ -180,7 +180,7 @@ Public Class FrmMain
         End Using
     End Sub
 
-    Private Sub ShowKValueEditor()
+    Private Sub ShowModificationEditor()
         Using modificationEditor As New FrmModifications
             modificationEditor.SetData(DefaultValuePairs, ModifiedDataList)
             modificationEditor.ShowDialog(Me)

@@ -80,7 +80,7 @@ Public Class FrmModifications
         FinishEditMode()
         ' K values are written before the M88 lines are inserted, because each insert shifts later
         ' list indices while the grid keeps the indices it was filled with.
-        SetStandardKValues()
+        SetKValueModifications()
         SetIkDrillModifications()
     End Sub
 
@@ -88,7 +88,7 @@ Public Class FrmModifications
         DgvModifications.EndEdit()
     End Sub
 
-    Private Sub SetStandardKValues()
+    Private Sub SetKValueModifications()
         For Each row As DataGridViewRow In DgvModifications.Rows
             Dim lineIndex As Integer = Integer.Parse(row.Cells(ColGRowIndex.Index).Value.ToString())
             ' An empty cell counts as 0, which means no change.
